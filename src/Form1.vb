@@ -190,6 +190,17 @@ Public Class Form1
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+        Dim xDoc As XDocument = XDocument.Load(xmlFileName)
+        Dim ns As XNamespace = "http:CustomersAndOrder"
+        If preLoad Then
+            Test(xDoc, ns)
+        End If
+
+        Dim start As Date = Date.Now
+        For Count As Int32 = 0 To iterations - 1
+            Test(xDoc, ns)
+        Next
+        Output("Test: ", Date.Now - start)
     End Sub
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click

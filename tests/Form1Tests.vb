@@ -51,6 +51,12 @@ Public Class Form1Tests
         Assert.Matches("^Get: \S+Cast\S+$", Control("outputTextBox").Text)
     End Sub
 
+    <Fact()> _
+    Public Sub Button10RunsTest()
+        Click("Button10")
+        Assert.StartsWith("XmlFile1.xml: 100 times Test: ", Control("outputTextBox").Text)
+    End Sub
+
     ' Only Button1 and Button2 write the company name; XmlFile1's one customer with an order
     ' shipped to OR is not its first customer.
     <Theory()> _
