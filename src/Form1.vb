@@ -32,9 +32,13 @@ Public Class Form1
 
     Private ReadOnly Property iterations() As Int32
         Get
-            ' iterationComboBox is editable, so typed non-numeric text makes CInt throw when a
-            ' test starts.
-            Return CInt(iterationComboBox.Text)
+            ' iterationComboBox is editable, so typed non-numeric text counts as no iterations and
+            ' the run writes "0 times".
+            Try
+                Return CInt(iterationComboBox.Text)
+            Catch ex As InvalidCastException
+                Return 0
+            End Try
         End Get
     End Property
 

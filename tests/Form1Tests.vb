@@ -115,8 +115,10 @@ Public Class Form1Tests
     End Sub
 
     <Fact()> _
-    Public Sub TypedIterationsThatAreNoNumberThrow()
+    Public Sub TypedIterationsThatAreNoNumberRunNoTimes()
         Control("iterationComboBox").Text = "ten"
-        Assert.Throws(Of InvalidCastException)(Sub() Click("Button1"))
+        Click("Button1")
+        Assert.StartsWith("XmlFile1.xml: 0 times TestXmlDocument: ", Control("outputTextBox").Text)
+        Assert.Empty(ConsoleLines())
     End Sub
 End Class
