@@ -222,14 +222,14 @@ Public Class Form1
         Console.WriteLine(ss.ToString().Substring(1, 100))
 
         ss = New System.Text.StringBuilder()
-        Dim zap = DateTime.Now
+        Dim castStart = DateTime.Now
         i = 0
         Do
             ss.Append(ns + "Fred")
             i = i + 1
         Loop Until i > 1000000
 
-        outputTextBox.Text = outputTextBox.Text & "Get: " & (marker - start).ToString() & "Cast" & (DateTime.Now - zap).ToString()
+        outputTextBox.Text = outputTextBox.Text & "Get: " & (marker - start).ToString() & "Cast" & (DateTime.Now - castStart).ToString()
         Console.WriteLine(ss.ToString().Substring(1, 100))
 
     End Sub
