@@ -237,7 +237,7 @@ Public Class Form1
         Const spacing As String = vbNewLine
 
         With outputTextBox
-            ' Example output: "XmlFile1.xml: 100 times TestXmlDocument: : 00:00:01.2500000".
+            ' Example output: "XmlFile1.xml: 100 times TestXmlDocument: 00:00:01.2500000".
             .Text += String.Format("{0}: {1} times {2}{3}" + spacing, xmlFileName, iterations, name, timespan.ToString())
         End With
     End Sub
